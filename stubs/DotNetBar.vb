@@ -48,6 +48,15 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            ' Mono leaves out the text of a button whose inner room is lower than a line of its
+            ' font (StartupManager's 21-pixel buttons), so the text is drawn over the whole face.
+            If ClientSize.Height - 8 < Font.Height Then
+                TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+            End If
+        End Sub
+
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             If disposing Then tip.Dispose()
             MyBase.Dispose(disposing)
