@@ -102,9 +102,10 @@ Public Class ProcessManager
 
                     Application.DoEvents()
                     System.Threading.Thread.Sleep(10)
-                Catch ex As ArgumentException
-                    ' GetProcessById throws ArgumentException once the process has exited, so its
-                    ' row is dropped and its id is freed for reuse.
+                Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is InvalidOperationException
+                    ' GetProcessById throws ArgumentException once the process has exited, and a
+                    ' process that exits between the calls above throws InvalidOperationException
+                    ' (both name its id), so its row is dropped and its id is freed for reuse.
                     Try
                         lvItem.Remove()
                         ' The id is rebuilt from every digit in the message, e.g. "a12b3" gives
@@ -175,7 +176,7 @@ Public Class ProcessManager
 
     Private Sub KillAllInstancesToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles KillAllInstancesToolStripMenuItem.Click
         Dim kills As Integer = 0
-        For Each Process As Process In Process.GetProcessesByName(lvProcess.SelectedItems(0).Text.Replace(".exe", ""))
+        For Each Process As Process In Process.GetProcessesByName(lvProcess.SelectedItems(0).Tag)
             Try
                 Process.Kill()
                 kills += 1
@@ -183,6 +184,6 @@ Public Class ProcessManager
                 MessageBoxEx.Show(API.translate_string("Could not kill process:") & " " & Process.ProcessName & ".exe" & " - " & ex.Message)
             End Try
         Next
-        MessageBoxEx.Show(kills.ToString & " " & API.translate_string("instances of") & " " & lvProcess.SelectedItems(0).Text.Replace(".exe", "") & API.translate_string(".exe were killed"))
+        MessageBoxEx.Show(kills.ToString & " " & API.translate_string("instances of") & " " & lvProcess.SelectedItems(0).Tag & API.translate_string(".exe were killed"))
     End Sub
 End Class
