@@ -56,7 +56,7 @@ Public Class HiddenForm
                 End While
                 value.Close()
                 wr.Close()
-                liste.Add(ScriptsDir & "\" & s)
+                liste.Add(Path.Combine(ScriptsDir, s))
                 line = reader.ReadLine()
                 Application.DoEvents()
             End While
