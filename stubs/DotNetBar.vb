@@ -146,7 +146,7 @@ Namespace DevComponents.DotNetBar
         Inherits Control
         Implements ISupportInitialize
 
-        Private ReadOnly strip As New FlowLayoutPanel() With {.Dock = DockStyle.Left, .Width = 130, .FlowDirection = FlowDirection.TopDown, .WrapContents = False}
+        Private ReadOnly strip As New FlowLayoutPanel() With {.Dock = DockStyle.Left, .Width = 130, .Font = New Font(FontFamily.GenericSansSerif, 8.0!), .FlowDirection = FlowDirection.TopDown, .WrapContents = False}
         Private ReadOnly tab_list As New TabCollection(Me)
         Private selected_index As Integer = -1
         Private initializing As Boolean
@@ -192,6 +192,12 @@ Namespace DevComponents.DotNetBar
             RebuildStrip()
         End Sub
 
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            ' The designer resumes layout without performing it, so the strip is docked here.
+            PerformLayout()
+        End Sub
+
         Protected Overrides Sub OnControlAdded(ByVal e As ControlEventArgs)
             MyBase.OnControlAdded(e)
             ' The strip is docked first, so the panels fill the room to its right.
@@ -214,7 +220,7 @@ Namespace DevComponents.DotNetBar
             strip.Controls.Clear()
             For Each item As SuperTabItem In tab_list
                 If Not item.Visible Then Continue For
-                Dim button As New Button() With {.Text = item.Text, .Image = item.Image, .Tag = item, .Width = strip.Width - 6, .Height = 26,
+                Dim button As New Button() With {.Text = item.Text, .Image = item.Image, .Tag = item, .Width = strip.Width - 2, .Height = 26, .Margin = New Padding(1, 0, 1, 0),
                     .ImageAlign = ContentAlignment.MiddleLeft, .TextAlign = ContentAlignment.MiddleLeft, .TextImageRelation = TextImageRelation.ImageBeforeText}
                 AddHandler button.Click, Sub(sender As Object, e As EventArgs) SelectedTabIndex = tab_list.IndexOf(DirectCast(DirectCast(sender, Button).Tag, SuperTabItem))
                 strip.Controls.Add(button)

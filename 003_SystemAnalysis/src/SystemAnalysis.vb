@@ -498,7 +498,6 @@ Public Class SystemAnalysis
             ' run can be requested meanwhile.
             If Not boxLogical.Text = get_string("Please select a disk drive:") Then
                 lbLogical.Items.Clear()
-                ThreadLogicalDisks.RunWorkerAsync()
                 boxLogical.Enabled = False
                 System_Ninja.API.start_progress_marquee(True)
                 ' Strips the "Type (Caption)" label built in the tab handler back to the caption.
@@ -506,6 +505,7 @@ Public Class SystemAnalysis
                 ' leaves "C:".
                 Dim logical_box As String = boxLogical.Text.Remove(0, boxLogical.Text.IndexOf("(") + 1)
                 disk_drive_selected = logical_box.TrimEnd(")"c)
+                ThreadLogicalDisks.RunWorkerAsync()
             End If
         Catch ex As Exception
             write_error(ex)
@@ -515,12 +515,12 @@ Public Class SystemAnalysis
         Try
             If Not boxHDD.Text = get_string("Please select a hard drive:") Then
                 lbHDD.Items.Clear()
-                ThreadHardDrive.RunWorkerAsync()
                 boxHDD.Enabled = False
                 System_Ninja.API.start_progress_marquee(True)
                 ' The combo text is the drive caption that ThreadHardDrive_DoWork compares against
                 ' each drive.
                 hard_drive_selected = boxHDD.Text
+                ThreadHardDrive.RunWorkerAsync()
             End If
         Catch ex As Exception
         End Try
@@ -529,12 +529,12 @@ Public Class SystemAnalysis
         Try
             If Not cboNetwork.Text = get_string("Please select a network adapter:") Then
                 lbNetwork.Items.Clear()
-                ThreadNetwork.RunWorkerAsync()
                 cboNetwork.Enabled = False
                 System_Ninja.API.start_progress_marquee(True)
                 ' The combo text is the adapter caption that ThreadNetwork_DoWork compares against
                 ' each adapter.
                 network_adapter_selected = cboNetwork.Text
+                ThreadNetwork.RunWorkerAsync()
             End If
         Catch ex As Exception
             write_error(ex)
