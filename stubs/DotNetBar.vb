@@ -217,7 +217,10 @@ Namespace DevComponents.DotNetBar
 
         Friend Sub RebuildStrip()
             If initializing Then Exit Sub
-            strip.Controls.Clear()
+            ' The old buttons are disposed, not only cleared: each caption set at load rebuilds the strip.
+            For Each old As Control In strip.Controls.Cast(Of Control)().ToList()
+                old.Dispose()
+            Next
             For Each item As SuperTabItem In tab_list
                 If Not item.Visible Then Continue For
                 Dim button As New Button() With {.Text = item.Text, .Image = item.Image, .Tag = item, .Width = strip.Width - 2, .Height = 26, .Margin = New Padding(1, 0, 1, 0),
