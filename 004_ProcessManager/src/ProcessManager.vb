@@ -34,13 +34,13 @@ Public Class ProcessManager
                 pid = item.SubItems(2).Text.ToString
                 If item.Selected Then
                     Process.GetProcessById(pid).Kill()
-
-                    ' Clearing both the list and the known ids makes the next pass rebuild every
-                    ' row.
-                    running_id.Clear()
-                    lvProcess.Items.Clear()
                 End If
             Next
+
+            ' Clearing both the list and the known ids makes the next pass rebuild every
+            ' row.
+            running_id.Clear()
+            lvProcess.Items.Clear()
         End If
     End Sub
     Private Sub lvProcess_ColumnClick(sender As Object, e As System.Windows.Forms.ColumnClickEventArgs) Handles lvProcess.ColumnClick

@@ -80,25 +80,39 @@ Public Class ProcessManagerTests
     End Sub
 
     <Fact>
-    Public Sub EndSelectedEndsTheSelectedProcessButRefusesToEndEveryRow()
+    Public Sub EndSelectedEndsEachSelectedProcessButRefusesToEndEveryRow()
         Dim sleeping As Process = Sleep()
+        Dim pair As Process() = {Sleep(), Sleep()}
+        Dim keeper As Process = Sleep()
         Dim survived_refusal As Boolean
+        Dim choose = Sub(chosen As Process())
+                         For Each item As ListViewItem In form.lvProcess.Items
+                             item.Selected = chosen.Any(Function(listed) item Is Row(listed))
+                         Next
+                     End Sub
         Run(Function()
-                If Row(sleeping) Is Nothing Then Return False
+                If {sleeping, pair(0), pair(1), keeper}.Any(Function(listed) Row(listed) Is Nothing) Then Return False
                 For Each item As ListViewItem In form.lvProcess.Items
                     item.Selected = True
                 Next
                 form.btnEndProcess.PerformClick()
                 survived_refusal = Not sleeping.WaitForExit(500)
-                For Each item As ListViewItem In form.lvProcess.Items
-                    item.Selected = item Is Row(sleeping)
-                Next
+                choose({sleeping})
                 form.btnEndProcess.PerformClick()
                 Return True
-            End Function)
+            End Function,
+            Function()
+                If Row(pair(0)) Is Nothing OrElse Row(pair(1)) Is Nothing Then Return False
+                choose(pair)
+                form.btnEndProcess.PerformClick()
+                Return True
+            End Function,
+            Function() Row(keeper) IsNot Nothing AndAlso Row(pair(0)) Is Nothing AndAlso Row(pair(1)) Is Nothing)
         Assert.True(survived_refusal)
         Assert.Contains("No. Ending all processes at the same time", alerts.ToString())
         Assert.True(sleeping.WaitForExit(5000))
+        Assert.All(pair, Sub(ended) Assert.True(ended.WaitForExit(5000)))
+        Assert.False(keeper.HasExited)
     End Sub
 
     <Fact>
