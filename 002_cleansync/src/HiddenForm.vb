@@ -45,7 +45,7 @@ Public Class HiddenForm
             line = reader.ReadLine()
             While Not line Is Nothing
                 value = WebRequest.Create(url & "\" & line).GetResponse.GetResponseStream
-                s = line.Remove(0, line.LastIndexOf("/") + 1)
+                s = line.Remove(0, line.LastIndexOfAny({"/"c, "\"c}) + 1)
                 File.Delete(ScriptsDir & "\" & s)
                 Dim wr As New BinaryWriter(New FileStream((ScriptsDir & "\" & s), FileMode.OpenOrCreate))
                 Dim buf(4096) As Byte
@@ -73,6 +73,7 @@ Public Class HiddenForm
             End Try
             End
         Catch exc As Exception
+            End
         End Try
     End Sub
 
@@ -93,7 +94,7 @@ Public Class HiddenForm
             line = reader.ReadLine()
             While Not line Is Nothing
                 value = WebRequest.Create(lang_url & "\" & line).GetResponse.GetResponseStream
-                s = line.Remove(0, line.LastIndexOf("/") + 1)
+                s = line.Remove(0, line.LastIndexOfAny({"/"c, "\"c}) + 1)
                 File.Delete(LangDir & "\" & s)
                 Dim wr As New BinaryWriter(New FileStream((LangDir & "\" & s), FileMode.OpenOrCreate))
                 Dim buf(4096) As Byte
@@ -116,13 +117,14 @@ Public Class HiddenForm
             End Try
             End
         Catch exc As Exception
+            End
         End Try
     End Sub
 
     Public Sub download_version_tag()
         Try
             Dim value As Stream = WebRequest.Create("http://content.updates.example/updates/systemninja/version.tag").GetResponse.GetResponseStream
-            Dim wr As New BinaryWriter(New FileStream(My.Computer.FileSystem.SpecialDirectories.Temp & "\version.tag", FileMode.OpenOrCreate))
+            Dim wr As New BinaryWriter(New FileStream(My.Computer.FileSystem.SpecialDirectories.Temp & "\version.tag", FileMode.Create))
             Dim buf(4096) As Byte
             Dim rd As Integer = value.Read(buf, 0, 4096)
             While rd > 0
@@ -132,6 +134,7 @@ Public Class HiddenForm
             value.Close()
             wr.Close()
         Catch ex As Exception
+            End
         End Try
         compare_versions(My.Computer.FileSystem.SpecialDirectories.Temp & "\version.tag")
     End Sub
@@ -158,6 +161,7 @@ Public Class HiddenForm
                 End
             End If
         Loop
+        End
     End Sub
 
     Private Function InternetConnectionAvailable() As Boolean

@@ -73,6 +73,10 @@ Public Class UpdateServer
         File.WriteAllText(target, text)
     End Sub
 
+    Public Sub Remove(ByVal name As String)
+        File.Delete(Path.Combine(Root, name))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Kill()
         server.WaitForExit()
@@ -88,13 +92,25 @@ Public Class Commands
         Me.server = server
     End Sub
 
-    <Fact>
-    Public Sub SyncRulesFetchesTheListedScriptsAndRemovesTheOthers()
+    ''' <summary>A script in a subfolder of the server is listed with either slash; it lands in the scripts folder.</summary>
+    <Theory>
+    <InlineData("rules/a.ini")>
+    <InlineData("rules\a.ini")>
+    Public Sub SyncRulesFetchesTheListedScriptsAndRemovesTheOthers(ByVal first As String)
+        server.Put("updates/systemninja/sync/systemninja.manifest", first & vbLf & "b.ini")
         AddStaleScript()
         Run("/SYNCRULES")
         Assert.Equal({"a.ini", "b.ini"}, Names(Scripts))
         Assert.Equal("A", File.ReadAllText(Path.Combine(Scripts, "a.ini")))
         Assert.False(File.Exists(Path.Combine(Path.GetDirectoryName(Exe), "systemninja.manifest")))
+    End Sub
+
+    <Fact>
+    Public Sub SyncRulesEndsAndKeepsTheScriptsWhenAListedOneIsMissing()
+        server.Put("updates/systemninja/sync/systemninja.manifest", "missing.ini")
+        AddStaleScript()
+        Run("/SYNCRULES")
+        Assert.Equal({"stale.ini"}, Names(Scripts))
     End Sub
 
     <Fact>
@@ -112,8 +128,17 @@ Public Class Commands
     <InlineData("/MANUALUPDATE", "03010000", "")>
     Public Sub UpdateAnnouncesANewerVersion(ByVal argument As String, ByVal version As String, ByVal announced As String)
         server.Put("updates/systemninja/version.tag", version)
+        ' A longer tag left from an earlier run is overwritten whole.
+        File.WriteAllText(VersionTag, "0000000000")
         Assert.Equal(announced, Run(argument))
         Assert.Equal(version, File.ReadAllText(VersionTag))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateAnnouncesNothingWhenTheServerHasNoVersion()
+        server.Remove("updates/systemninja/version.tag")
+        File.WriteAllText(VersionTag, "03010001")
+        Assert.Equal("", Run("/SILENTUPDATE"))
     End Sub
 
     <Theory>
