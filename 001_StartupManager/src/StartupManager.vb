@@ -109,7 +109,8 @@ Public Class StartupManager
 #Region " highlight unnecessary "
     Private Sub HighlightUnnecessaryToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles HighlightUnnecessaryToolStripMenuItem.Click
         For Each item As ListViewItem In lbStartup.Items
-            Dim mTooltip As String = item.Tag.ToString()
+            ' A row without a Tag gives "" and is skipped.
+            Dim mTooltip As String = Convert.ToString(item.Tag)
             ' The phrase is translated before the comparison, so it matches only if the tag text
             ' ends in the phrase in the current UI language.
             If mTooltip.EndsWith(System_Ninja.API.translate_string("Can be safely removed.")) Then

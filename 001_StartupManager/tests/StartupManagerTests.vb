@@ -100,11 +100,14 @@ Public Class StartupManagerTests
         Assert.Equal({"Present", "Ghost"}, Names())
     End Sub
 
+    ''' <summary>A row that the host hands in without its description (Tag) is passed over.</summary>
     <Fact>
     Public Sub HighlightColoursOnlyTheEntriesThatCanGo()
+        form.lbStartup.Items.Add("Untagged")
         form.HighlightUnnecessaryToolStripMenuItem.PerformClick()
         Assert.Equal(Color.Aqua, Row("Ghost").BackColor)
         Assert.NotEqual(Color.Aqua, Row("Present").BackColor)
+        Assert.NotEqual(Color.Aqua, Row("Untagged").BackColor)
     End Sub
 
     <Fact>
