@@ -33,7 +33,11 @@ Public Class ProcessManager
                 ' Column 2 holds the process id.
                 pid = item.SubItems(2).Text.ToString
                 If item.Selected Then
-                    Process.GetProcessById(pid).Kill()
+                    Try
+                        Process.GetProcessById(pid).Kill()
+                    Catch ex As Exception
+                        MessageBoxEx.Show(API.translate_string("Could not kill process:") & " " & item.Tag & ".exe" & " - " & ex.Message)
+                    End Try
                 End If
             Next
 

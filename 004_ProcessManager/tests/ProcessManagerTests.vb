@@ -115,6 +115,29 @@ Public Class ProcessManagerTests
         Assert.False(keeper.HasExited)
     End Sub
 
+    ''' <summary>A selected row whose process has already exited is reported; the other selected one still ends.</summary>
+    <Fact>
+    Public Sub EndSelectedReportsAProcessThatCannotBeEndedAndEndsTheRest()
+        Dim gone As Process = Sleep()
+        Dim sleeping As Process = Sleep()
+        Dim report As String = Nothing
+        Run(Function()
+                If Row(gone) Is Nothing OrElse Row(sleeping) Is Nothing Then Return False
+                gone.Kill()
+                gone.WaitForExit()
+                Row(gone).Selected = True
+                Row(sleeping).Selected = True
+                Try
+                    report = KillReport(AddressOf form.btnEndProcess.PerformClick)
+                Catch ex As ArgumentException
+                    ' Unreported, the exited process's error leaves report empty.
+                End Try
+                Return True
+            End Function)
+        Assert.StartsWith("Could not kill process: pmsleeper.exe - ", report)
+        Assert.True(sleeping.WaitForExit(5000))
+    End Sub
+
     <Fact>
     Public Sub TheKillBoxKillsEveryProcessOfTheTypedName()
         Dim sleeping As Process() = {Sleep(), Sleep()}
