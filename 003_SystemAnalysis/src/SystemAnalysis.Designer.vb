@@ -22,6 +22,7 @@ Partial Class SystemAnalysis
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SystemAnalysis))
         Me.tabAnalysis = New DevComponents.DotNetBar.SuperTabControl()
         Me.SuperTabControlPanel13 = New DevComponents.DotNetBar.SuperTabControlPanel()
@@ -30,7 +31,7 @@ Partial Class SystemAnalysis
         Me.tabCDDrive = New DevComponents.DotNetBar.SuperTabItem()
         Me.SuperTabControlPanel12 = New DevComponents.DotNetBar.SuperTabControlPanel()
         Me.lbBIOS = New System.Windows.Forms.ListView()
-        Me.mnuWindowsInfo = New System.Windows.Forms.ContextMenuStrip()
+        Me.mnuWindowsInfo = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.CopyToClipboardToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SaveListToTextFileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.tabBIOS = New DevComponents.DotNetBar.SuperTabItem()

@@ -493,9 +493,9 @@ Public Class SystemAnalysis
     End Sub
     Private Sub boxLogical_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles boxLogical.SelectedIndexChanged
         Try
-            ' The box stays disabled until AnalysisWorkersCompleted. Calling RunWorkerAsync on a
-            ' BackgroundWorker that is still busy throws InvalidOperationException, so no second
-            ' run can be requested meanwhile.
+            ' The box stays disabled until AnalysisWorkersCompleted finds its worker done. Calling
+            ' RunWorkerAsync on a BackgroundWorker that is still busy throws
+            ' InvalidOperationException, so no second run can be requested meanwhile.
             If Not boxLogical.Text = get_string("Please select a disk drive:") Then
                 lbLogical.Items.Clear()
                 boxLogical.Enabled = False
@@ -523,6 +523,7 @@ Public Class SystemAnalysis
                 ThreadHardDrive.RunWorkerAsync()
             End If
         Catch ex As Exception
+            write_error(ex)
         End Try
     End Sub
     Private Sub cboNetwork_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNetwork.SelectedIndexChanged
@@ -561,7 +562,7 @@ Public Class SystemAnalysis
     End Sub
     ''' <summary>
     ''' One handler serves all nine workers. It stops the marquee started when a worker was launched
-    ''' and turns all four selectors back on.
+    ''' and turns each of the four selectors back on whose worker is not busy.
     ''' </summary>
     Private Sub AnalysisWorkersCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles _
         ThreadBios.RunWorkerCompleted, _
@@ -574,10 +575,10 @@ Public Class SystemAnalysis
         ThreadNetwork.RunWorkerCompleted, _
         ThreadProcessor.RunWorkerCompleted
         System_Ninja.API.start_progress_marquee(False)
-        boxHDD.Enabled = True
-        boxLogical.Enabled = True
-        cboNetwork.Enabled = True
-        cboGraphics.Enabled = True
+        boxHDD.Enabled = Not ThreadHardDrive.IsBusy
+        boxLogical.Enabled = Not ThreadLogicalDisks.IsBusy
+        cboNetwork.Enabled = Not ThreadNetwork.IsBusy
+        cboGraphics.Enabled = Not ThreadGraphics.IsBusy
     End Sub
     ''' <summary>
     ''' Matches AddHardwareItem so the workers can add rows on the UI thread through BeginInvoke.
