@@ -7,9 +7,9 @@ Public Class HiddenForm
     Friend version_number As String = "03010000"
     Dim ScriptsDir As String = (System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetEntryAssembly().Location) & "\scripts")
     Dim LangDir As String = (System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetEntryAssembly().Location) & "\localizations")
-    Dim aPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetEntryAssembly().Location)
+    Dim AppDir As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetEntryAssembly().Location)
     Dim show_negative_update_result As Boolean = False
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub HiddenForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim argument As String = Nothing
         Try : argument = Environment.GetCommandLineArgs(1)
         Catch ex As IndexOutOfRangeException : End Try
@@ -31,23 +31,23 @@ Public Class HiddenForm
     Public Sub sync_rules()
         Try
             If Not Directory.Exists(ScriptsDir) Then My.Computer.FileSystem.CreateDirectory(ScriptsDir)
-            If File.Exists(aPath & "\systemninja.manifest") Then My.Computer.FileSystem.DeleteFile(aPath & "\systemninja.manifest")
-            My.Computer.Network.DownloadFile(url & "systemninja.manifest", aPath & "\systemninja.manifest")
+            If File.Exists(AppDir & "\systemninja.manifest") Then My.Computer.FileSystem.DeleteFile(AppDir & "\systemninja.manifest")
+            My.Computer.Network.DownloadFile(url & "systemninja.manifest", AppDir & "\systemninja.manifest")
         Catch ex As Exception
         End Try
         Try
             Dim liste As New List(Of String)
-            Dim file_path As String = aPath & "\systemninja.manifest"
+            Dim file_path As String = AppDir & "\systemninja.manifest"
             Dim value As Stream
             Dim reader As New StreamReader(file_path)
             Dim line As String
-            Dim s As String
+            Dim file_name As String
             line = reader.ReadLine()
             While Not line Is Nothing
                 value = WebRequest.Create(url & "\" & line).GetResponse.GetResponseStream
-                s = line.Remove(0, line.LastIndexOfAny({"/"c, "\"c}) + 1)
-                File.Delete(ScriptsDir & "\" & s)
-                Dim wr As New BinaryWriter(New FileStream((ScriptsDir & "\" & s), FileMode.OpenOrCreate))
+                file_name = line.Remove(0, line.LastIndexOfAny({"/"c, "\"c}) + 1)
+                File.Delete(ScriptsDir & "\" & file_name)
+                Dim wr As New BinaryWriter(New FileStream((ScriptsDir & "\" & file_name), FileMode.OpenOrCreate))
                 Dim buf(4096) As Byte
                 Dim rd As Integer = value.Read(buf, 0, 4096)
                 While rd > 0
@@ -56,7 +56,7 @@ Public Class HiddenForm
                 End While
                 value.Close()
                 wr.Close()
-                liste.Add(Path.Combine(ScriptsDir, s))
+                liste.Add(Path.Combine(ScriptsDir, file_name))
                 line = reader.ReadLine()
                 Application.DoEvents()
             End While
@@ -90,13 +90,13 @@ Public Class HiddenForm
             Dim value As Stream
             Dim reader As New StreamReader(file_path)
             Dim line As String
-            Dim s As String
+            Dim file_name As String
             line = reader.ReadLine()
             While Not line Is Nothing
                 value = WebRequest.Create(lang_url & "\" & line).GetResponse.GetResponseStream
-                s = line.Remove(0, line.LastIndexOfAny({"/"c, "\"c}) + 1)
-                File.Delete(LangDir & "\" & s)
-                Dim wr As New BinaryWriter(New FileStream((LangDir & "\" & s), FileMode.OpenOrCreate))
+                file_name = line.Remove(0, line.LastIndexOfAny({"/"c, "\"c}) + 1)
+                File.Delete(LangDir & "\" & file_name)
+                Dim wr As New BinaryWriter(New FileStream((LangDir & "\" & file_name), FileMode.OpenOrCreate))
                 Dim buf(4096) As Byte
                 Dim rd As Integer = value.Read(buf, 0, 4096)
                 While rd > 0
@@ -105,7 +105,7 @@ Public Class HiddenForm
                 End While
                 value.Close()
                 wr.Close()
-                liste.Add(LangDir & "\" & s)
+                liste.Add(LangDir & "\" & file_name)
                 line = reader.ReadLine()
                 Application.DoEvents()
             End While
@@ -143,10 +143,9 @@ Public Class HiddenForm
         If Not File.Exists(versionFilePath) Then Exit Sub
         Dim sr As New StreamReader(versionFilePath)
         Do While sr.Peek > -1
-            Dim server_version As String = sr.ReadLine().ToString
-            Dim own_version As String = version_number
-            If server_version.Length <> own_version.Length Then End
-            If CType(server_version, Integer) > CType(own_version, Integer) Then
+            Dim server_version As String = sr.ReadLine()
+            If server_version.Length <> version_number.Length Then End
+            If CType(server_version, Integer) > CType(version_number, Integer) Then
                 Try
                     System_Ninja.UI.new_version_available("YOUR_UPDATE_KEY")
                     End
