@@ -6,11 +6,11 @@ Public Class ProcessManager
     Private stoprun As Boolean = False
     Private running_id As New List(Of Int32)
 
-    Private Sub Form1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub ProcessManager_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Ends the refresh loop in Timer1_Tick.
         stoprun = True
     End Sub
-    Private Sub Form1_Load(sender As Object, e As System.EventArgs) Handles Me.Load
+    Private Sub ProcessManager_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         lvProcess.Columns.Clear()
         lvProcess.Columns.Add(API.translate_string("Process"), 200, HorizontalAlignment.Left)
         lvProcess.Columns.Add(API.translate_string("Program Path"), 170, HorizontalAlignment.Left)
@@ -31,7 +31,7 @@ Public Class ProcessManager
 
             For Each item As ListViewItem In lvProcess.Items
                 ' Column 2 holds the process id.
-                pid = item.SubItems(2).Text.ToString
+                pid = item.SubItems(2).Text
                 If item.Selected Then
                     Try
                         Process.GetProcessById(pid).Kill()
@@ -71,7 +71,7 @@ Public Class ProcessManager
                         prc(2) = p.Id
                         ' PrivateMemorySize64 is in bytes, e.g. 5,242,880 bytes shows as 5,120
                         ' KiB; -1 takes the regional default for decimal places.
-                        prc(3) = FormatNumber((p.PrivateMemorySize64 / 1024), -1).ToString & " KiB"
+                        prc(3) = FormatNumber((p.PrivateMemorySize64 / 1024), -1) & " KiB"
 
                         itm = New ListViewItem(prc)
                         If p.Responding = False Then
@@ -96,7 +96,7 @@ Public Class ProcessManager
                     Else
                         lvItem.BackColor = Color.Red
                     End If
-                    Dim memorySize As String = FormatNumber((p.PrivateMemorySize64 / 1024), -1).ToString & "KiB"
+                    Dim memorySize As String = FormatNumber((p.PrivateMemorySize64 / 1024), -1) & "KiB"
                     lvItem.SubItems(3).Text = memorySize
                     If p.MainWindowTitle <> "" Then
                         lvItem.SubItems(0).Text = p.MainWindowTitle & " (" & p.ProcessName & ".exe)"
@@ -128,11 +128,10 @@ Public Class ProcessManager
     End Sub
     Private Function extract_numbers(ByVal str As String) As Int32
         Try
-            Dim strChars() As Char = str.ToCharArray
             Dim strResult As String = Nothing
-            For Each _Char As Char In strChars
-                If Char.IsDigit(_Char) Then
-                    strResult &= _Char
+            For Each character As Char In str
+                If Char.IsDigit(character) Then
+                    strResult &= character
                 End If
             Next
             Return CInt(strResult)
@@ -154,12 +153,12 @@ Public Class ProcessManager
         Else
             Dim kills As Integer = 0
             ' GetProcessesByName expects the name without its extension.
-            For Each Process As Process In Process.GetProcessesByName(txtManualKill.Text.Replace(".exe", ""))
+            For Each instance As Process In Process.GetProcessesByName(txtManualKill.Text.Replace(".exe", ""))
                 Try
-                    Process.Kill()
+                    instance.Kill()
                     kills += 1
                 Catch ex As Exception
-                    MessageBoxEx.Show(API.translate_string("Could not kill process:") & " " & Process.ProcessName & ".exe" & " - " & ex.Message)
+                    MessageBoxEx.Show(API.translate_string("Could not kill process:") & " " & instance.ProcessName & ".exe" & " - " & ex.Message)
                 End Try
             Next
             MessageBoxEx.Show(kills.ToString & " " & API.translate_string("instances of") & " " & txtManualKill.Text.Replace(".exe", "") & API.translate_string(".exe were killed"))
@@ -180,12 +179,12 @@ Public Class ProcessManager
 
     Private Sub KillAllInstancesToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles KillAllInstancesToolStripMenuItem.Click
         Dim kills As Integer = 0
-        For Each Process As Process In Process.GetProcessesByName(lvProcess.SelectedItems(0).Tag)
+        For Each instance As Process In Process.GetProcessesByName(lvProcess.SelectedItems(0).Tag)
             Try
-                Process.Kill()
+                instance.Kill()
                 kills += 1
             Catch ex As Exception
-                MessageBoxEx.Show(API.translate_string("Could not kill process:") & " " & Process.ProcessName & ".exe" & " - " & ex.Message)
+                MessageBoxEx.Show(API.translate_string("Could not kill process:") & " " & instance.ProcessName & ".exe" & " - " & ex.Message)
             End Try
         Next
         MessageBoxEx.Show(kills.ToString & " " & API.translate_string("instances of") & " " & lvProcess.SelectedItems(0).Tag & API.translate_string(".exe were killed"))
