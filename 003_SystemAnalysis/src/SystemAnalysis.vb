@@ -17,7 +17,7 @@ Public Class SystemAnalysis
     ''' Load fills the Operating System list directly. The other lists wait until their tab is
     ''' opened.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SystemAnalysis_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BackgroundImage = System_Ninja.API.custom_background_image
         ' With the tab hidden, the CD branch of the tab handler is not reached through the tab
         ' strip.
@@ -61,14 +61,14 @@ Public Class SystemAnalysis
             ' Load returns, in the order they were queued.
             Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), WindowsVersion, get_string("Windows Edition"), lbWindows)
             Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), WindowsBuild, get_string("Windows Version"), lbWindows)
-            Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), Environment.MachineName.ToString, get_string("Machine Name"), lbWindows)
+            Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), Environment.MachineName, get_string("Machine Name"), lbWindows)
             Dim uptime As Double = Environment.TickCount
             ' \ truncates to whole units. A tick count of 7,260,000 ms gives 7,260 s and then 121
             ' minutes.
             uptime = uptime \ 1000 \ 60
             Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), uptime.ToString, get_string("System Uptime (minutes)"), lbWindows)
             Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), Environment.Version.ToString, get_string("CLR Version"), lbWindows)
-            Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), Environment.UserName.ToString, get_string("Current User Name"), lbWindows)
+            Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), Environment.UserName, get_string("Current User Name"), lbWindows)
             Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), Environment.SystemDirectory, get_string("System Directory Path"), lbWindows)
             Me.lbWindows.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), GetWindowsSerial("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows NT\CurrentVersion\", "DigitalProductId"), get_string("Windows Serial Key"), lbWindows)
 
@@ -190,7 +190,7 @@ Public Class SystemAnalysis
             ElseIf tabGraphics.IsSelected = True Then
                 cboGraphics.Text = get_string("Please select a graphics card:")
                 If cboGraphics.Items.Count = 1 Then
-                    For Each gpu_id As String In HardWareInfo.Gpu.GPUList
+                    For Each gpu_id As String In Gpu.GPUList
                         Dim graphic_card As New Gpu(gpu_id)
                         Me.cboGraphics.Items.Add(graphic_card.Name)
                     Next
@@ -332,25 +332,25 @@ Public Class SystemAnalysis
     ''' and adds rows for each one whose caption equals disk_drive_selected.
     ''' </summary>
     Private Sub ThreadLogicalDisks_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ThreadLogicalDisks.DoWork
-        Dim logicDisks As New LogicalDisk(LogicalDisk.LogicalDiskList(0))
+        Dim logical_disk As New LogicalDisk(LogicalDisk.LogicalDiskList(0))
 
         For Each lg As String In LogicalDisk.LogicalDiskList
-            logicDisks.setDeviceID(lg)
-            If disk_drive_selected = logicDisks.Caption Then
+            logical_disk.setDeviceID(lg)
+            If disk_drive_selected = logical_disk.Caption Then
                 Try
-                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), "(" & logicDisks.Caption & ")", get_string("Local Disk:"), lbLogical)
-                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), logicDisks.Description, get_string("Description:"), lbLogical)
-                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), logicDisks.DriveType, get_string("Drive Type:"), lbLogical)
-                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), logicDisks.FileSystem, get_string("File System:"), lbLogical)
-                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), logicDisks.VolumeSerialNumber, get_string("Serial Number:"), lbLogical)
+                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), "(" & logical_disk.Caption & ")", get_string("Local Disk:"), lbLogical)
+                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), logical_disk.Description, get_string("Description:"), lbLogical)
+                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), logical_disk.DriveType, get_string("Drive Type:"), lbLogical)
+                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), logical_disk.FileSystem, get_string("File System:"), lbLogical)
+                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), logical_disk.VolumeSerialNumber, get_string("Serial Number:"), lbLogical)
                     ' Example: 500,107,862,016 bytes gives 476,940 MiB after the two \ 1024 steps,
                     ' and the next line gives 465 GiB.
-                    Dim TotalSizeMB As Double = CLng(logicDisks.TotalSize) \ 1024 \ 1024
-                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), FormatNumber(logicDisks.TotalSize, 0), get_string("Total size in Bytes:"), lbLogical)
+                    Dim TotalSizeMB As Double = CLng(logical_disk.TotalSize) \ 1024 \ 1024
+                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), FormatNumber(logical_disk.TotalSize, 0), get_string("Total size in Bytes:"), lbLogical)
                     lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), FormatNumber(TotalSizeMB, 0) & " " & "MiB", get_string("Total Size in Megabytes:"), lbLogical)
                     lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), FormatNumber(TotalSizeMB \ 1024, 0) & " " & "GiB", get_string("Total Size in Gigabytes:"), lbLogical)
-                    Dim freespaceMB As Double = CLng(logicDisks.FreeSpace) \ 1024 \ 1024
-                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), FormatNumber(logicDisks.FreeSpace, 0) & "B", get_string("Free Space in Bytes:"), lbLogical)
+                    Dim freespaceMB As Double = CLng(logical_disk.FreeSpace) \ 1024 \ 1024
+                    lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), FormatNumber(logical_disk.FreeSpace, 0) & "B", get_string("Free Space in Bytes:"), lbLogical)
                     lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), FormatNumber(freespaceMB, 0) & "MB", get_string("Free Space in Megabytes:"), lbLogical)
                     lbLogical.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), (freespaceMB \ 1024) & "GB", get_string("Free Space in Gigabytes:"), lbLogical)
                     ' Example: 100,000 MB free of 476,940 MB gives 20.97. Rounding to two decimals
@@ -380,29 +380,29 @@ Public Class SystemAnalysis
     ''' both sets of rows are added.
     ''' </summary>
     Private Sub ThreadHardDrive_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ThreadHardDrive.DoWork
-        Dim heard_disk As New Hdd(Hdd.DrivesList(0))
+        Dim hard_disk As New Hdd(Hdd.DrivesList(0))
 
         For Each str As String In Hdd.DrivesList
-            heard_disk.setDeviceID(str)
-            If hard_drive_selected = heard_disk.Caption Then
+            hard_disk.setDeviceID(str)
+            If hard_drive_selected = hard_disk.Caption Then
 
                 Try
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.Caption, get_string("Name"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.Model, get_string("Model"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.BytesPerSector, get_string("Bytes Per Sector"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.FirmwareRevision, get_string("Firmware Revision"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.InterfaceType, get_string("Interface Type"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.MediaType, get_string("Media Type"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.Partitions, get_string("Partitions"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.PNPDeviceID, get_string("PNP Device ID"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.SectorsPerTrack, get_string("Sectors Per Track"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.SerialNumber, get_string("Serial Number"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.TotalCylinders, get_string("Total Cylinders"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.TotalHeads, get_string("Total Heads"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.TotalSectors, get_string("Total Sectors"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.TotalTracks, get_string("Total Tracks"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.TracksPerCylinder, get_string("Tracks Per Cylinder"), lbHDD)
-                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), heard_disk.TotalSizeInBytes, get_string("Total Size In Bytes"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.Caption, get_string("Name"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.Model, get_string("Model"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.BytesPerSector, get_string("Bytes Per Sector"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.FirmwareRevision, get_string("Firmware Revision"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.InterfaceType, get_string("Interface Type"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.MediaType, get_string("Media Type"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.Partitions, get_string("Partitions"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.PNPDeviceID, get_string("PNP Device ID"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.SectorsPerTrack, get_string("Sectors Per Track"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.SerialNumber, get_string("Serial Number"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.TotalCylinders, get_string("Total Cylinders"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.TotalHeads, get_string("Total Heads"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.TotalSectors, get_string("Total Sectors"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.TotalTracks, get_string("Total Tracks"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.TracksPerCylinder, get_string("Tracks Per Cylinder"), lbHDD)
+                    Me.lbHDD.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), hard_disk.TotalSizeInBytes, get_string("Total Size In Bytes"), lbHDD)
                 Catch ex As Exception
                     write_error(ex)
                 End Try
@@ -462,18 +462,18 @@ Public Class SystemAnalysis
         Dim graphics_card As New Gpu(graphics_card_selected)
 
         Try
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.Name, get_string("Name"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.Caption, get_string("Caption"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.DriverVersion, get_string("Driver Version"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.AdapterDACType, get_string("Adapter DAC Type"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.AdapterRAM, get_string("Adapter RAM"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.CurrentBitsPerPixel, get_string("Current Bits Per Pixel"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.CurrentHorizontalResolution, get_string("Current Horizontal Resolution"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.CurrentNumberOfColors, get_string("Current Number Of Colors"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.CurrentRefreshRate, get_string("Current Refresh Rate"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.PNPDeviceID, get_string("PNP Device ID"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.VideoModeDescription, get_string("Video Mode Description"), lbGraphics)
-            lbNetwork.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.VideoProcessor, get_string("Video Processor"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.Name, get_string("Name"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.Caption, get_string("Caption"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.DriverVersion, get_string("Driver Version"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.AdapterDACType, get_string("Adapter DAC Type"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.AdapterRAM, get_string("Adapter RAM"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.CurrentBitsPerPixel, get_string("Current Bits Per Pixel"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.CurrentHorizontalResolution, get_string("Current Horizontal Resolution"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.CurrentNumberOfColors, get_string("Current Number Of Colors"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.CurrentRefreshRate, get_string("Current Refresh Rate"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.PNPDeviceID, get_string("PNP Device ID"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.VideoModeDescription, get_string("Video Mode Description"), lbGraphics)
+            lbGraphics.BeginInvoke(New AddHardwareValue(AddressOf AddHardwareItem), graphics_card.VideoProcessor, get_string("Video Processor"), lbGraphics)
         Catch ex As Exception
             write_error(ex)
         End Try
@@ -583,16 +583,16 @@ Public Class SystemAnalysis
     ''' <summary>
     ''' Matches AddHardwareItem so the workers can add rows on the UI thread through BeginInvoke.
     ''' </summary>
-    Delegate Sub AddHardwareValue(ByVal item As String, ByVal type As String, ByVal lv_ctrl As ListView)
+    Delegate Sub AddHardwareValue(ByVal value As String, ByVal label As String, ByVal lv_ctrl As ListView)
     ''' <summary>
     ''' The label goes in column 0 (Property) and the value in column 1 (Details), the reverse of
     ''' the parameter order. Every caller passes the value first and the label second.
     ''' </summary>
-    Public Sub AddHardwareItem(ByVal items As String, ByVal types As String, ByVal lv As ListView)
+    Public Sub AddHardwareItem(ByVal value As String, ByVal label As String, ByVal lv As ListView)
         Dim list_items(1) As String
         Try
-            list_items(0) = types
-            list_items(1) = items
+            list_items(0) = label
+            list_items(1) = value
             Dim parent As New ListViewItem(list_items)
             lv.Items.Add(parent)
         Catch ex As Exception
@@ -616,9 +616,9 @@ Public Class SystemAnalysis
             ' WriteAllText below appends, so an existing file is removed first to keep its old
             ' lines out. File.Delete does nothing when the file does not exist.
             System.IO.File.Delete(save_file.FileName)
-            For Each str As ListViewItem In control.Items
-                Dim type As String = str.SubItems(0).Text
-                Dim value As String = str.SubItems(1).Text
+            For Each row As ListViewItem In control.Items
+                Dim type As String = row.SubItems(0).Text
+                Dim value As String = row.SubItems(1).Text
 
                 ' Each row becomes one line of the form "Label  {value}", with two spaces before
                 ' the brace.
@@ -700,8 +700,7 @@ Public Class SystemAnalysis
             Next cont
             Return StrReverse(correctKey)
         Catch ex As Exception
-            Dim err As String = get_string("Error occurred")
-            Return err
+            Return get_string("Error occurred")
         End Try
 
     End Function
