@@ -12,8 +12,7 @@ namespace SimpleNinja
         {
             try
             {
-                List<string> changes = System_Ninja.API.DeleteJunkStartups(dry_run);
-                return changes;
+                return System_Ninja.API.DeleteJunkStartups(dry_run);
             }
             catch (System.Exception exec)
             {
